@@ -46,14 +46,16 @@ Public Class Form1
                     TextBox2.Text = ""
                 End If
             Next
-            ' Enter marks the next submit as an add; picking a list item clears this, so submit
-            ' then saves the note instead.
-            addwordb = True
+            ' Enter marks the next submit as an add only for a word not in the list, which leaves no
+            ' word picked; a listed word is picked, so submit then saves its note instead.
+            addwordb = Not ComboBox1.Items.Contains(TextBox1.Text)
+            If addwordb = True Then indexNumber = 0
 
         End If
     End Sub
     Public Sub addWord()
-        If addwordb = True Then
+        ' A blank word would break the no-blank-rows rule of column A, so it is not added.
+        If addwordb = True AndAlso TextBox1.Text <> "" Then
 
             Ws1.Cells(countNumber + 1, 1).value = TextBox1.Text
             Ws1.Cells(countNumber + 1, 2).value = TextBox2.Text
@@ -83,6 +85,8 @@ Public Class Form1
         ' The pointer must stay down for at least two ticks before the box moves, so a plain click
         ' does not drag it.
         If t > 1 Then
+            ' Locations are in the form's client coordinates, not the pointer's screen ones.
+            Dim MousePosition As Point = PointToClient(Cursor.Position)
             TextBox1.Location = New Point(MousePosition.X, MousePosition.Y - 10)
             ComboBox1.Location = New Point(MousePosition.X, MousePosition.Y + 51 - 20)
             TextBox2.Location = New Point(MousePosition.X, MousePosition.Y + 96 - 21)
@@ -98,6 +102,8 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         path = My.Computer.FileSystem.CurrentDirectory & "\words.xlsm"
         IsFileOpen(New FileInfo(path))
+        ' Refusing to close a workbook held elsewhere has closed the form.
+        If IsDisposed Then Exit Sub
 
         Exapp = New Microsoft.Office.Interop.Excel.Application
         Wk1 = Exapp.Workbooks.Open(path)
@@ -115,6 +121,8 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+        ' Nothing is open when the form closes from Load.
+        If Wk1 Is Nothing Then Exit Sub
         Wk1.Save()
         Wk1.Close()
         Wk1 = Nothing
@@ -127,6 +135,8 @@ Public Class Form1
 
 
     Private Sub deletebutton_Click(sender As Object, e As EventArgs) Handles deletebutton.Click
+        ' Row 0 means no word is picked.
+        If indexNumber = 0 Then Exit Sub
         Dim result As MsgBoxResult = MsgBox("Delete " & ComboBox1.Text & "?", MsgBoxStyle.YesNo)
         If result = vbYes Then
             ' Deleting shifts the rows below up, so the list is rebuilt to keep rows and indexes
@@ -139,6 +149,7 @@ Public Class Form1
             Next
             ComboBox1.Text = ""
             TextBox2.Text = ""
+            indexNumber = 0
         End If
     End Sub
 
@@ -184,8 +195,8 @@ Public Class Form1
 
     Private Sub submitbotton_Click(sender As Object, e As EventArgs) Handles submitbotton.Click
         addWord()
-        ' Only when no word was added is the note written to the selected row.
-        If addwordb = False Then
+        ' Only when no word was added and a word is picked is the note written to its row.
+        If addwordb = False AndAlso indexNumber > 0 Then
             Try
                 Ws1.Cells(indexNumber, 2).value = TextBox2.Text
             Catch ex As Exception

@@ -33,6 +33,9 @@ Public Class JobTests
     Public Sub SubmitAddsANewWordSortedAndSelectsIt()
         Session.Folder({"banana", "yellow"}, {"Cherry", "red"}, {"apple", "green"})
         Dim s As New Session
+        s.Enter("")
+        s.Click("submitbotton")
+        Assert.Equal({"banana", "Cherry", "apple"}, s.Items)
         s.Enter("Blueberry")
         s.Note.Text = "blue"
         s.Click("submitbotton")
@@ -46,11 +49,17 @@ Public Class JobTests
     Public Sub SubmitSavesTheNoteOfThePickedWord()
         Session.Folder({"apple", "red"}, {"pear", "green"})
         Dim s As New Session
+        s.Note.Text = "none picked"
+        s.Click("submitbotton")
         s.List.SelectedIndex = 1
         s.Note.Text = "ripe"
         s.Click("submitbotton")
+        s.Enter("apple")
+        s.Note.Text = "sweet"
+        s.Click("submitbotton")
+        Assert.Equal({"apple", "pear"}, s.Items)
         s.Form.Close()
-        Assert.Equal({"apple=red", "pear=ripe"}, Session.Saved())
+        Assert.Equal({"apple=sweet", "pear=ripe"}, Session.Saved())
     End Sub
 
     <Fact>
@@ -65,6 +74,14 @@ Public Class JobTests
         s.Click("deletebutton")
         Assert.Equal({"apple", "plum"}, s.Items)
         Assert.Equal("", s.Note.Text)
+        ' A Yes stands ready, but with no word picked, after a delete or a new word, nothing is asked.
+        Dim unanswered = Session.Answer("Yes")
+        s.Click("deletebutton")
+        s.List.SelectedIndex = 1
+        s.Enter("kiwi")
+        s.Click("deletebutton")
+        unanswered.Stop()
+        Assert.Equal({"apple", "plum"}, s.Items)
         s.Form.Close()
         Assert.Equal({"apple=red", "plum=purple"}, Session.Saved())
     End Sub
@@ -73,17 +90,18 @@ Public Class JobTests
     Public Sub HoldingTheMouseOnTheTopBoxDragsTheInputs()
         Session.Folder({"apple", "red"})
         Dim s As New Session
+        s.Form.Location = New Point(100, 50)
         Cursor.Position = New Point(400, 300)
         Session.Raise(s.Word, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Assert.True(Session.Until(Function() s.Word.Location = New Point(400, 290)))
-        Assert.Equal(New Point(400, 331), s.List.Location)
-        Assert.Equal(New Point(400, 375), s.Note.Location)
-        Assert.Equal(New Point(475, 375), s.Form.Controls("submitbotton").Location)
-        Assert.Equal(New Point(523, 375), s.Form.Controls("deletebutton").Location)
+        Assert.True(Session.Until(Function() s.Form.PointToScreen(s.Word.Location) = New Point(400, 290)))
+        Assert.Equal(New Point(400, 331), s.Form.PointToScreen(s.List.Location))
+        Assert.Equal(New Point(400, 375), s.Form.PointToScreen(s.Note.Location))
+        Assert.Equal(New Point(475, 375), s.Form.PointToScreen(s.Form.Controls("submitbotton").Location))
+        Assert.Equal(New Point(523, 375), s.Form.PointToScreen(s.Form.Controls("deletebutton").Location))
         Session.Raise(s.Word, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Cursor.Position = New Point(200, 200)
         Session.Until(Function() False)
-        Assert.Equal(New Point(400, 290), s.Word.Location)
+        Assert.Equal(New Point(400, 290), s.Form.PointToScreen(s.Word.Location))
         s.Form.Close()
     End Sub
 
@@ -104,6 +122,10 @@ Public Class JobTests
     Public Sub AWorkbookHeldOpenAtStartIsClosedAfterYesAndOk()
         Session.Folder({"apple", "red"}, {"pear", "green"})
         Dim held = New Microsoft.Office.Interop.Excel.Application().Workbooks.Open(IO.Path.GetFullPath("words.xlsm"))
+        ' No leaves it held and closes the form.
+        Session.Answer("No")
+        Dim refused As New Session
+        Assert.True(refused.Form.IsDisposed)
         Session.Answer("Yes", "OK")
         Dim s As New Session
         Assert.Equal({"apple", "pear"}, s.Items)

@@ -57,8 +57,9 @@ Public Class Session
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
     End Sub
 
-    ' Clicks these buttons, in turn, in the message boxes that the program shows.
-    Public Shared Sub Answer(ParamArray buttons As String())
+    ' Clicks these buttons, in turn, in the message boxes that the program shows, until the
+    ' returned timer is stopped.
+    Public Shared Function Answer(ParamArray buttons As String()) As Timer
         Dim pending As New Queue(Of String)(buttons)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
@@ -75,7 +76,8 @@ Public Class Session
                 Next
             End Sub
         timer.Start()
-    End Sub
+        Return timer
+    End Function
 
     ' Lets the form handle its messages until the condition holds, for at most five seconds.
     Public Shared Function Until(condition As Func(Of Boolean)) As Boolean
