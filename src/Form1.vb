@@ -258,7 +258,7 @@ Public Class Form1
 
         ' Keep only the low 16 bits of the HRESULT, the Win32 error code: 32 is a sharing
         ' violation and 33 a lock violation, both meaning another process holds the file.
-        Dim errorCode As Integer = Marshal.GetHRForException(exception) And ((1 << 16) - 1)
+        Dim errorCode As Integer = Marshal.GetHRForException(exception) And &HFFFF
 
         Return errorCode = 32 OrElse errorCode = 33
 
