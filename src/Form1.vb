@@ -59,7 +59,7 @@ Public Class Form1
 
             Ws1.Cells(countNumber + 1, 1).value = TextBox1.Text
             Ws1.Cells(countNumber + 1, 2).value = TextBox2.Text
-            countNumber = Exapp.WorksheetFunction.CountA((Ws1.Range("A:A")))
+            countNumber = Exapp.WorksheetFunction.CountA(Ws1.Range("A:A"))
             ' Sorting reorders the rows, so the list is refilled and the new word's row is looked
             ' up again.
             Ws1.Columns("A:C").sort(Key1:=Ws1.Range("a1"), Order1:=Excel.XlSortOrder.xlAscending)
@@ -113,7 +113,7 @@ Public Class Form1
 
         ' Column A must have no blank cells: CountA counts only filled cells, and the count is
         ' used as the last row and the place for the next word.
-        countNumber = Exapp.WorksheetFunction.CountA((Ws1.Range("A:A")))
+        countNumber = Exapp.WorksheetFunction.CountA(Ws1.Range("A:A"))
         ' Row i goes to item i - 1, so a list index plus 1 is the sheet row.
         For i As Integer = 1 To countNumber
             ComboBox1.Items.Add(Ws1.Cells(i, 1).value)
@@ -142,7 +142,7 @@ Public Class Form1
             ' Deleting shifts the rows below up, so the list is rebuilt to keep rows and indexes
             ' matched.
             Ws1.Rows(indexNumber).delete
-            countNumber = Exapp.WorksheetFunction.CountA((Ws1.Range("A:A")))
+            countNumber = Exapp.WorksheetFunction.CountA(Ws1.Range("A:A"))
             ComboBox1.Items.Clear()
             For i As Integer = 1 To countNumber
                 ComboBox1.Items.Add(Ws1.Cells(i, 1).value)
