@@ -223,11 +223,11 @@ Public Class Form1
             ' Only a locked file prompts the user; any other failure to open is swallowed here.
             If TypeOf ex Is IOException AndAlso IsFileLocked(ex) Then
 
-                Dim result2 As String = MsgBox("File is running, Would you close all the file without saving?,", MsgBoxStyle.YesNo)
+                Dim result2 As MsgBoxResult = MsgBox("File is running, Would you close all the file without saving?,", MsgBoxStyle.YesNo)
 
                 If result2 = MsgBoxResult.Yes Then
-                    Dim result3 As String = MessageBox.Show("The Tender Excel file will be close without saving, Still Process?", "Critical Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, True)
-                    If result3 = MsgBoxResult.Ok Then
+                    Dim result3 As DialogResult = MessageBox.Show("The Tender Excel file will be close without saving, Still Process?", "Critical Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, True)
+                    If result3 = DialogResult.OK Then
 
                         Dim wb(1)
 
